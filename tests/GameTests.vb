@@ -45,6 +45,19 @@ Public Class GameTests
         End Using
     End Sub
 
+    ' Walks the hero from start into the trigger 4 pixels on and through its talk; returns the
+    ' tunes named on the way.
+    Private Shared Function Visit(ByVal start As Integer) As List(Of String)
+        Dim tunes As New List(Of String)
+        ZadX = start
+        ZadVect = 1
+        PlayUntil(Function()
+                      tunes.Add(MidiName)
+                      Return ZadWhere = SceneEnum.Village And ZadX = start + 8
+                  End Function)
+        Return tunes
+    End Function
+
     Private Shared Sub Press(ByVal key As Keys, ByVal down As Boolean)
         Dim handler = GetType(Control).GetMethod(If(down, "OnKeyDown", "OnKeyUp"), BindingFlags.Instance Or BindingFlags.NonPublic)
         handler.Invoke(Form, New Object() {New KeyEventArgs(key)})
@@ -92,43 +105,25 @@ Public Class GameTests
 
     <Test>
     Public Sub TheElderGivesGoldOnceAndMovesTheChapterOn()
-        Dim tunes As New List(Of String)
-        ZadX = 72
-        ZadVect = 1
-        PlayUntil(Function()
-                      tunes.Add(MidiName)
-                      Return ZadWhere = SceneEnum.Village And ZadX = 80
-                  End Function)
-        Assert.That(tunes, Does.Contain("soncho.mid"))
+        Assert.That(Visit(72), Does.Contain("soncho.mid"))
         Assert.That(MidiName, [Is].EqualTo("ZaddleMarch.mid"))
         Assert.That(CType(Chapter, ChapterNum), [Is].EqualTo(ChapterNum.KinkaGet))
         Assert.That(Form.Label3.Text, Does.Contain("Gold : 1700Zp"))
 
         StatusWindow(0, "None", 0)
-        ZadX = 72
-        ZadVect = 1
-        PlayUntil(Function() ZadWhere = SceneEnum.Village And ZadX = 80)
+        Visit(72)
         Assert.That(CType(Chapter, ChapterNum), [Is].EqualTo(ChapterNum.KinkaGet))
         Assert.That(Form.Label3.Text, Does.Contain("Gold : 0Zp"))
     End Sub
 
     <Test>
     Public Sub TheShopSellsTheScrollOnlyAfterTheElder()
-        ZadX = 164
-        ZadVect = 1
-        PlayUntil(Function() ZadWhere = SceneEnum.Village And ZadX = 172)
+        Visit(164)
         Assert.That(CType(Chapter, ChapterNum), [Is].EqualTo(ChapterNum.BoukenStart))
         Assert.That(Form.Label3.Text, Does.Contain("Item : None"))
 
-        Dim tunes As New List(Of String)
         Chapter = ChapterNum.KinkaGet
-        ZadX = 164
-        ZadVect = 1
-        PlayUntil(Function()
-                      tunes.Add(MidiName)
-                      Return ZadWhere = SceneEnum.Village And ZadX = 172
-                  End Function)
-        Assert.That(tunes, Does.Contain("Tiffle.mid"))
+        Assert.That(Visit(164), Does.Contain("Tiffle.mid"))
         Assert.That(CType(Chapter, ChapterNum), [Is].EqualTo(ChapterNum.MakimonoGet))
         Assert.That(Form.Label3.Text, Does.Contain("Gold : 0Zp").And.Contain("Item : Dragon Scroll"))
     End Sub
