@@ -58,9 +58,13 @@ Public Class GameTests
         Return tunes
     End Function
 
+    ' Raises a control's event as Windows would, through its protected On... method.
+    Private Shared Sub Raise(ByVal target As Control, ByVal onEvent As String, ByVal e As EventArgs)
+        GetType(Control).GetMethod(onEvent, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(target, New Object() {e})
+    End Sub
+
     Private Shared Sub Press(ByVal key As Keys, ByVal down As Boolean)
-        Dim handler = GetType(Control).GetMethod(If(down, "OnKeyDown", "OnKeyUp"), BindingFlags.Instance Or BindingFlags.NonPublic)
-        handler.Invoke(Form, New Object() {New KeyEventArgs(key)})
+        Raise(Form, If(down, "OnKeyDown", "OnKeyUp"), New KeyEventArgs(key))
     End Sub
 
     <Test>
@@ -71,7 +75,7 @@ Public Class GameTests
             AddHandler clicker.Tick,
                 Sub()
                     themePlayed = GetMidiMode()
-                    GetType(Control).GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(title, New Object() {EventArgs.Empty})
+                    Raise(title, "OnClick", EventArgs.Empty)
                 End Sub
             clicker.Start()
             title.ShowDialog()
