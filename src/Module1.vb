@@ -221,7 +221,7 @@ Module Module1
 
     ''' <summary>
     ''' AttackStatus is not set here, so the loop ends only when something sets it True during
-    ''' BatSpeak's DoEvents wait.
+    ''' BatSpeak's DoEvents wait, or when the main window closes.
     ''' </summary>
     Sub LastDragonMode()
 
@@ -265,7 +265,7 @@ Module Module1
 
             End If
 
-        Loop Until AttackStatus = True
+        Loop Until AttackStatus = True Or Gaming = False
         'DO-LOOP FINISH
 
         MainForm.btnBougyo.Visible = False
@@ -379,7 +379,8 @@ Module Module1
     End Sub
 
     ''' <summary>
-    ''' Blocks by pumping events until NextStep becomes True. An empty S1 clears the speaker label.
+    ''' Blocks by pumping events until NextStep becomes True or the main window closes (Gaming
+    ''' False). An empty S1 clears the speaker label.
     ''' </summary>
     Sub Speak(ByVal S1 As String, ByVal S2 As String)
 
@@ -393,7 +394,7 @@ Module Module1
         MainForm.btnNext.Visible = True
         NextStep = False
 
-        Do While NextStep = False
+        Do While NextStep = False And Gaming = True
             Application.DoEvents()
         Loop
 
@@ -418,7 +419,7 @@ Module Module1
         MainForm.Label1.Text = S2
         NextStep = False
 
-        Do While NextStep = False
+        Do While NextStep = False And Gaming = True
             Application.DoEvents()
         Loop
 
@@ -438,8 +439,8 @@ Module Module1
         EndingRoll.Timer1.Interval = 85
         PlayMidi("AfterDragost.mid")
         EndingRoll.Show()
-        ' Waits until Label1 has scrolled above -360 pixels.
-        Do While EndingRoll.Label1.Top > -360
+        ' Waits until Label1 has scrolled above -360 pixels, or until the staff roll is closed.
+        Do While EndingRoll.Label1.Top > -360 And EndingRoll.Visible
             Application.DoEvents()
         Loop
 

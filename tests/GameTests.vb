@@ -210,6 +210,13 @@ Public Class GameTests
         Assert.That(LegendOfZaddle.My.MyProject.Forms.EndingRoll.Label1.Top, [Is].LessThanOrEqualTo(-360))
         Assert.That(LegendOfZaddle.My.MyProject.Forms.EndingRoll.Opacity, [Is].LessThan(0.05))
         LegendOfZaddle.My.MyProject.Forms.EndingRoll.Close()
+
+        ' Closed while it scrolls, the staff roll no longer holds Ending in its wait.
+        Using closer As New Timer With {.Interval = 300}
+            AddHandler closer.Tick, Sub() LegendOfZaddle.My.MyProject.Forms.EndingRoll.Close()
+            closer.Start()
+            Ending()
+        End Using
     End Sub
 
     <Test>
@@ -220,6 +227,17 @@ Public Class GameTests
                   End Function)
         Assert.That(AllDone, [Is].False)
         Assert.That(GetMidiMode(), [Is].False)
+
+        ' Closed while the elder talks, the game ends too.
+        InitializeGame()
+        Form.Show()
+        ZadX = 72
+        ZadVect = 1
+        PlayUntil(Function()
+                      If Form.picBox.Visible Then Form.Close()
+                      Return False
+                  End Function)
+        Assert.That(AllDone, [Is].False)
     End Sub
 
     <Test>
