@@ -46,10 +46,10 @@ Namespace My.Resources
             End Set
         End Property
         
-        Friend ReadOnly Property MAP() As System.Resources.ResXFileRef
+        Friend ReadOnly Property MAP() As System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("MAP", resourceCulture)
-                Return CType(obj,System.Resources.ResXFileRef)
+                Return CType(obj,System.Drawing.Bitmap)
             End Get
         End Property
     End Module
