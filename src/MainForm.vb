@@ -34,7 +34,7 @@ Public Class MainForm
         ' The encounter flag is redrawn every tick and only while moving, so it must be read
         ' before the next tick. At 0.07 per 500 ms tick, walking averages one encounter per about
         ' 14 ticks, or about 7 seconds.
-        If (ZadVect + ZadVectY) <> 0 And Rnd(1) < 0.07 Then
+        If (ZadVect <> 0 Or ZadVectY <> 0) And Rnd(1) < 0.07 Then
             HepTiming = True
         Else
             HepTiming = False
