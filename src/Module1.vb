@@ -149,7 +149,7 @@ Module Module1
                 Speak("ロドム村長", "これまで幾人かがその竜に挑んだが、とてもかなう相手ではなかった。")
                 Speak("ロドム村長", "ザドル殿、そなたの眼は輝いておる。わしにはわかる。ザドル殿であれば、きっと竜を見事しとめるであろうことが。")
                 Speak("ロドム村長", "ザドル殿、少ないが、この老いぼれからの授け物じゃ。何かの足しになろう。")
-                My.Computer.Audio.Play("ZadFanf.wav")
+                My.Computer.Audio.Play(IO.Path.Combine(My.Application.Info.DirectoryPath, "ZadFanf.wav"))
                 StatusWindow(1700, "None", 0)
                 Speak("", "ザドルは、金貨1700ゼップを受け取った。")
                 Speak("ロドム村長", "頼みましたぞ。我が村を…救ってくだされ…。")
@@ -196,7 +196,7 @@ Module Module1
                 Speak("チフル", "でも、この巻物を使いこなせる人は、この世にそう多くないと聞くわ。限られた勇者だけが、この巻物の力を活かせるの。")
                 Speak("チフル", "あ、そうそう。この巻物、めったに手に入らない墨で書かれてるから、少し値が張るの。" & vbNewLine & _
                         "だけど今日は大サービス！1700ゼップで譲ってあげるわ。")
-                My.Computer.Audio.Play("ZadFanf.wav")
+                My.Computer.Audio.Play(IO.Path.Combine(My.Application.Info.DirectoryPath, "ZadFanf.wav"))
                 ' Shows gold 0 because all 1700 Zp are paid for the scroll.
                 StatusWindow(0, "Dragon Scroll", 0)
                 Speak("", "ザドルは、金貨1700ゼップを渡し、竜の巻物を手に入れた。")

@@ -123,9 +123,8 @@ Module MyMidi
 
         ulengt = 512
         hwndcall = 0
-        ' The path comes from the current working directory, which may differ from the
-        ' executable's folder.
-        MidiF = """" & CurDir() & "\" & MF & """"
+        ' The tunes lie in the executable's folder, whatever the working directory is.
+        MidiF = """" & My.Application.Info.DirectoryPath & "\" & MF & """"
         ' 前の演奏を停止
         Stopmidi()
         ' MIDIを演奏

@@ -10,7 +10,6 @@ Public Class GameTests
 
     <SetUp>
     Public Sub StartGame()
-        Environment.CurrentDirectory = TestContext.CurrentContext.TestDirectory
         Chapter = ChapterNum.BoukenStart
         AllDone = False
         AttackStatus = False
