@@ -2,7 +2,7 @@ Public Class MainForm
 
     Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer1.Tick
 
-        If Not (ZadWhere = 1 Or ZadWhere = 2) Then Exit Sub
+        If Not (ZadWhere = SceneEnum.Village Or ZadWhere = SceneEnum.Field) Then Exit Sub
 
         ZadAnime = Not ZadAnime
 
@@ -28,7 +28,7 @@ Public Class MainForm
         ' vertically.
         ZadX += ZadVect * 4
 
-        If ZadWhere = 2 Then
+        If ZadWhere = SceneEnum.Field Then
             ZadY += ZadVectY
         End If
         ' The encounter flag is redrawn every tick and only while moving, so it must be read
@@ -54,14 +54,14 @@ Public Class MainForm
 
     Private Sub MainForm_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
 
-        If ZadWhere = 3 Then Exit Sub
+        If ZadWhere = SceneEnum.Soncho Then Exit Sub
 
         Select Case e.KeyCode
             Case Keys.Right
                 ZadVect = 1
             Case Keys.Left
                 ZadVect = -1
-                If ZadWhere = 1 Then
+                If ZadWhere = SceneEnum.Village Then
                     If ZadX <= 4 Then
                         ZadX = 4
                     End If
@@ -75,7 +75,7 @@ Public Class MainForm
     End Sub
 
     Private Sub MainForm_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyUp
-        If ZadWhere = 3 Then Exit Sub
+        If ZadWhere = SceneEnum.Soncho Then Exit Sub
         ' Releasing any key stops movement on both axes.
         ZadVect = 0
         ZadVectY = 0

@@ -32,7 +32,7 @@ Module Module1
     ''' <summary>
     ''' Chapter only moves forward, from 1 (BoukenStart) to 4 (DragonKilled).
     ''' </summary>
-    Public Chapter As Integer = 1
+    Public Chapter As Integer = ChapterNum.BoukenStart
     Public NextStep As Boolean
     Public AttackStatus As Boolean
     Public HepTiming As Boolean
@@ -273,8 +273,7 @@ Module Module1
         MainForm.btnMahou.Visible = False
 
         Speak("", "ザドルは「竜の巻物」にある呪文を唱えた！")
-        ' Value 2 is SceneEnum.Field.
-        MusicLoop(2)
+        MusicLoop(SceneEnum.Field)
         MainForm.picBox.Visible = False
         StatusWindow(65535, "None", 65535)
         MainForm.picZaddle.Visible = True
@@ -339,15 +338,15 @@ Module Module1
         ' 音楽を繰り返し演奏する
 
         Select Case A
-            Case 1
+            Case SceneEnum.Village
                 MidiName = "ZaddleMarch.mid"
-            Case 3
+            Case SceneEnum.Soncho
                 MidiName = "soncho.mid"
-            Case 4
+            Case SceneEnum.Tiffle
                 MidiName = "Tiffle.mid"
-            Case 2
+            Case SceneEnum.Field
                 MidiName = "syounouANC.mid"
-            Case 5
+            Case SceneEnum.DragonBattle
                 MidiName = "LastDragon.mid"
         End Select
 
