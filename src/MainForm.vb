@@ -44,7 +44,7 @@ Public Class MainForm
     End Sub
 
     Private Sub MainForm_Disposed(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Disposed
-        Stopmidi()
+        StopMidi()
     End Sub
 
     Private Sub MainForm_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed

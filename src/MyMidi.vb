@@ -56,7 +56,7 @@ Module MyMidi
 
     End Sub
 
-    Sub Stopmidi()
+    Sub StopMidi()
 
         Dim ulengt As Integer
         Dim retVal As Integer
@@ -96,7 +96,7 @@ Module MyMidi
         ' Quotes keep a path containing spaces as one MCI argument.
         MidiF = """" & MF & """"
         ' 前の演奏を停止
-        Stopmidi()
+        StopMidi()
         ' MIDIを演奏
         retVal = mciSendString("open " & MidiF & " type sequencer alias Midi", szstr, ulengt, hwndcall)
         retVal = mciSendString("play Midi", szstr, ulengt, hwndcall)
@@ -126,7 +126,7 @@ Module MyMidi
         ' The tunes lie in the executable's folder, whatever the working directory is.
         MidiF = """" & My.Application.Info.DirectoryPath & "\" & MF & """"
         ' 前の演奏を停止
-        Stopmidi()
+        StopMidi()
         ' MIDIを演奏
         retVal = mciSendString("open " & MidiF & " type sequencer alias Midi", szstr, ulengt, hwndcall)
         retVal = mciSendString("play Midi", szstr, ulengt, hwndcall)
@@ -134,7 +134,7 @@ Module MyMidi
     End Sub
 
     Sub StopMidi2()
-        Stopmidi()
+        StopMidi()
 
     End Sub
 End Module
