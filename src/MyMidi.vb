@@ -132,9 +132,4 @@ Module MyMidi
         retVal = mciSendString("play Midi", szstr, ulengt, hwndcall)
 
     End Sub
-
-    Sub StopMidi2()
-        StopMidi()
-
-    End Sub
 End Module
