@@ -11,7 +11,6 @@ Module MyMidi
 
     Function GetMidiLocate() As Integer
         ' MIDIの再生位置を返す
-        Dim MidiLocate As Integer
         Dim lpszStatus As String = Space$(256)
         Dim uLength As Integer = 512
         Dim hwndCallback As Integer
@@ -20,8 +19,7 @@ Module MyMidi
         retValue = mciSendString("Status Midi position", lpszStatus, uLength, _
         hwndCallback)
         ' Val returns 0 when the reply has no leading number.
-        MidiLocate = Val(lpszStatus)
-        Return MidiLocate
+        Return Val(lpszStatus)
     End Function
 
     Function GetMidiMode()
@@ -35,7 +33,7 @@ Module MyMidi
         retValue = mciSendString("Status Midi mode", lpszStatus, uLength, _
         hwndCallback)
         ' Any mode string starting with P counts as playing.
-        If UCase(Left$(lpszStatus.ToString, 1)) = "P" Then
+        If UCase(Left$(lpszStatus, 1)) = "P" Then
             Return True
         Else
             Return False
@@ -61,11 +59,9 @@ Module MyMidi
         Dim ulengt As Integer
         Dim retVal As Integer
         Dim szstr As String
-        Dim upstr As String
         Dim hwndcall As Integer
 
         szstr = Space$(256)
-        upstr = "                                                  "
         ulengt = 1
         hwndcall = 0
         ' Return codes are ignored, so closing when nothing is open does no harm here.
@@ -76,14 +72,11 @@ Module MyMidi
     Sub PlayMidiPath(ByRef MF As String)
         ' MFで指定されたファイル名のMIDIを、フォルダ指定有りで再生する
 
-        Dim upstr As String
         Dim ulengt As Integer
         Dim szstr As String
         Dim retVal As Integer
         Dim hwndcall As Integer
         Dim MidiF As String
-
-        upstr = "                                                  "
 
         szstr = Space$(256)
 
@@ -106,14 +99,11 @@ Module MyMidi
     Sub PlayMidi(ByRef MF As String)
         ' MFで指定されたファイル名のMIDIを、デフォルトのフォルダから再生する
 
-        Dim upstr As String
         Dim ulengt As Integer
         Dim szstr As String
         Dim retVal As Integer
         Dim hwndcall As Integer
         Dim MidiF As String
-
-        upstr = ""
 
         szstr = Space$(256)
 
