@@ -330,14 +330,14 @@ Module Module1
     End Sub
 
     ''' <summary>
-    ''' A takes SceneEnum values, and any other value keeps the previous MidiName. StopMidi must
+    ''' Scene takes SceneEnum values, and any other value keeps the previous MidiName. StopMidi must
     ''' come first because PlayLoopMidi only opens a file when nothing is playing; without it the
     ''' old tune would continue.
     ''' </summary>
-    Sub MusicLoop(ByVal A As Integer)
+    Sub MusicLoop(ByVal Scene As Integer)
         ' 音楽を繰り返し演奏する
 
-        Select Case A
+        Select Case Scene
             Case SceneEnum.Village
                 MidiName = "ZaddleMarch.mid"
             Case SceneEnum.Soncho
@@ -379,17 +379,17 @@ Module Module1
 
     ''' <summary>
     ''' Blocks by pumping events until NextStep becomes True or the main window closes (Gaming
-    ''' False). An empty S1 clears the speaker label.
+    ''' False). An empty Speaker clears the speaker label.
     ''' </summary>
-    Sub Speak(ByVal S1 As String, ByVal S2 As String)
+    Sub Speak(ByVal Speaker As String, ByVal Message As String)
 
-        If S1 = "" Then
+        If Speaker = "" Then
             MainForm.Label2.Text = ""
         Else
-            MainForm.Label2.Text = "【" & S1 & "】"
+            MainForm.Label2.Text = "【" & Speaker & "】"
         End If
 
-        MainForm.Label1.Text = S2
+        MainForm.Label1.Text = Message
         MainForm.btnNext.Visible = True
         NextStep = False
 
@@ -408,14 +408,14 @@ Module Module1
     ''' Unlike Speak, this leaves btnNext visibility to the caller, so battle buttons can stay
     ''' shown.
     ''' </summary>
-    Sub BatSpeak(ByVal S1 As String, ByVal S2 As String)
-        If S1 = "" Then
+    Sub BatSpeak(ByVal Speaker As String, ByVal Message As String)
+        If Speaker = "" Then
             MainForm.Label2.Text = ""
         Else
-            MainForm.Label2.Text = "《《" & S1 & "》》"
+            MainForm.Label2.Text = "《《" & Speaker & "》》"
         End If
 
-        MainForm.Label1.Text = S2
+        MainForm.Label1.Text = Message
         NextStep = False
 
         Do While NextStep = False And Gaming = True
